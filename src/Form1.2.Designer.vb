@@ -1,0 +1,49 @@
+Partial Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents trbCurveFan1 As TrackBar
+    Friend WithEvents trbCurveFan2 As TrackBar
+    Friend WithEvents trbCurveFan3 As TrackBar
+    Friend WithEvents trbCurveFan4 As TrackBar
+    Friend WithEvents trbCurveFan5 As TrackBar
+    Friend WithEvents trbCurveFan6 As TrackBar
+    Friend WithEvents trbCurveFan7 As TrackBar
+    Friend WithEvents trbCurveFan8 As TrackBar
+    Friend WithEvents tbCurveFan1 As TextBox
+    Friend WithEvents tbCurveFan2 As TextBox
+    Friend WithEvents tbCurveFan3 As TextBox
+    Friend WithEvents tbCurveFan4 As TextBox
+    Friend WithEvents tbCurveFan5 As TextBox
+    Friend WithEvents tbCurveFan6 As TextBox
+    Friend WithEvents tbCurveFan7 As TextBox
+    Friend WithEvents tbCurveFan8 As TextBox
+    Friend WithEvents trbCurveFan9 As TrackBar
+    Friend WithEvents tbCurveFan9 As TextBox
+    Friend WithEvents trbCurveFan10 As TrackBar
+    Friend WithEvents tbCurveFan10 As TextBox
+    Friend WithEvents tbCurveTemp10 As TextBox
+    Friend WithEvents tbCurveTemp9 As TextBox
+    Friend WithEvents tbCurveTemp1 As TextBox
+    Friend WithEvents Timer1 As Timer
+    Friend WithEvents tbCurveFan11 As TextBox
+    Friend WithEvents trbCurveFan11 As TrackBar
+    Friend WithEvents tbCurveTemp11 As TextBox
+    Friend WithEvents PictureBox2 As PictureBox
+    Friend WithEvents tbFanSpeedSensor As TextBox
+    Friend WithEvents tbGPUTempSensor As TextBox
+    Friend WithEvents Label3 As Label
+    Friend WithEvents Label2 As Label
+    Friend WithEvents Label1 As Label
+    Friend WithEvents tbCPUTempSensor As TextBox
+    Friend WithEvents btnDonate As Button
+    Friend WithEvents grpFanSpeeds As Panel
+    Friend WithEvents lblFanSpeeds As Label
+    Friend WithEvents grpSensors As Panel
+    Friend WithEvents lblSensorMonitoring As Label
+    Friend WithEvents tbCurveTemp3 As TextBox
+    Friend WithEvents tbCurveTemp6 As TextBox
+    Friend WithEvents tbCurveTemp5 As TextBox
+    Friend WithEvents tbCurveTemp8 As TextBox
+    Friend WithEvents tbCurveTemp4 As TextBox
+    Friend WithEvents tbCurveTemp2 As TextBox
+End Class
