@@ -2,6 +2,7 @@ Module ControlExtensions
     ''' <summary>
     ''' Returns descendants at every depth, never root itself.
     ''' </summary>
+    <Runtime.CompilerServices.Extension()>
     Public Function GetChildControlsRecursive(Of T As Control)(ByVal root As Control) As IEnumerable(Of T)
         If (root Is Nothing) Then Throw New ArgumentNullException(NameOf(root))
 

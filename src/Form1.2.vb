@@ -8,7 +8,14 @@ Partial Public Class Form1
     Inherits Form
 
     Public Sub New()
+        ' Mono's TrackBar checks its range while the designer still sets it up, so the slider push
+        ' rule waits until every slider has its range.
+        SliderValidation = False
         InitializeComponent()
+        SliderValidation = True
+        ' Mono recreates the window, and raises Load again, when Form1_Load turns ShowInTaskbar off,
+        ' so it is off before the form is first shown.
+        ShowInTaskbar = False
     End Sub
 
     <System.Diagnostics.DebuggerNonUserCode()>
