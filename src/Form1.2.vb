@@ -430,7 +430,7 @@ Partial Public Class Form1
     ''' locations above.
     ''' </summary>
     Dim CPUTempSensorLoc_FF_D5 As String = "0xFF00D538"
-    Dim GPUTempSensorLoc_FF_D5 As String = "0xFE00D53A"
+    Dim GPUTempSensorLoc_FF_D5 As String = "0xFF00D53A"
 
 
     'Speed stuff (The Addresses)

@@ -278,16 +278,13 @@ Partial Public Class Form1
         ' A saved mode other than 1, 2 or 3 reapplies no curve and leaves the machine in mode 3.
         If CurrentPowerMode = 1 Then
             QuietUIAndVariables()
-            ApplyQuietCurveOnly()
-            ApplyCurve()
+            ApplyQuietModeAndCurve()
         ElseIf CurrentPowerMode = 2 Then
             BalanceUIAndVariables()
-            ApplyBalanceCurveOnly()
-            ApplyCurve()
+            ApplyBalanceModeAndCurve()
         ElseIf CurrentPowerMode = 3 Then
             PerformanceUIAndVariables()
-            ApplyPerformanceCurveOnly()
-            ApplyCurve()
+            ApplyPerformanceModeAndCurve()
         End If
 
     End Sub

@@ -33,6 +33,7 @@ Partial Public Class Form1
         ' Acceleration and Hysteresis are read as exactly one character after their key, so only a
         ' single digit reaches the text boxes.
         tbAcceleration.Text = INIContents.Substring(INIContents.IndexOf("Acceleration=") + "Acceleration=".Length, 1)
+        CurveFanAccelerationChoice = tbAcceleration.Text
         tbHysteresis.Text = INIContents.Substring(INIContents.IndexOf("Hysteresis=") + "Hysteresis=".Length, 1)
 
         If INIContents.Contains("FanCurveLimit=") Then

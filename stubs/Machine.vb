@@ -110,8 +110,9 @@ Friend Class Machine
         If memory Is Nothing Then Return False
         For line = 0 To memory.Lines.Count - 1
             If memory.Lines(line).StartsWith(";") OrElse Not memory.Lines(line).Contains("=") Then Continue For
-            index = CInt(address - ParseAddress(MemoryStart(line)))
-            If index >= 0 AndAlso index < MemoryBytes(line).Length Then Return True
+            Dim offset As Long = address - ParseAddress(MemoryStart(line))
+            index = CInt(Math.Max(-1, Math.Min(offset, Integer.MaxValue)))
+            If offset >= 0 AndAlso offset < MemoryBytes(line).Length Then Return True
         Next
         Return False
     End Function

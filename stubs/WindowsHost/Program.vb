@@ -27,7 +27,7 @@ Module Program
         If words.Length = 0 Then Return 0
         Select Case words(0).ToLowerInvariant()
             Case "sc" : Return ServiceControl(words, command)
-            Case "reg" : Return RegQuery(words)
+            Case "reg" : Return RegQuery(command)
             Case "powercfg" : Return PowerCfg(words)
         End Select
         Dim exe As Match = Regex.Match(command, "^(.+?\.exe)(?:\s+(.*))?$", RegexOptions.IgnoreCase)
@@ -79,18 +79,20 @@ Module Program
     End Function
 
     ''' <summary>reg query KEY /v NAME, printing a DWORD as reg does (0x1).</summary>
-    Private Function RegQuery(words As String()) As Integer
-        Dim section As MachineSection = New Machine().Sections.FirstOrDefault(Function(s) s.Header.StartsWith("registry ") AndAlso RegistryKey(s.Header.Substring(9)) = RegistryKey(words(2)))
-        Dim value As String = If(section Is Nothing OrElse words.Length < 5, Nothing, section.GetValue(words(4)))
+    Private Function RegQuery(command As String) As Integer
+        Dim query As Match = Regex.Match(command, "^reg\s+query\s+(.+?)\s*/v\s+(\S+)", RegexOptions.IgnoreCase)
+        Dim section As MachineSection = New Machine().Sections.FirstOrDefault(Function(s) s.Header.StartsWith("registry ") AndAlso RegistryKey(s.Header.Substring(9)) = RegistryKey(query.Groups(1).Value))
+        Dim value As String = If(section Is Nothing, Nothing, section.GetValue(query.Groups(2).Value))
         If value Is Nothing Then
             Console.Error.WriteLine("ERROR: The system was unable to find the specified registry key or value.")
             Return 1
         End If
-        Console.WriteLine(vbCrLf & words(2) & vbCrLf & "    " & words(4) & "    REG_DWORD    0x" & Convert.ToInt32(value).ToString("x"))
+        Console.WriteLine(vbCrLf & query.Groups(1).Value & vbCrLf & "    " & query.Groups(2).Value & "    REG_DWORD    0x" & Convert.ToInt32(value).ToString("x"))
         Return 0
     End Function
 
-    ''' <summary>Mono drops the backslashes of an unquoted argument, so keys are compared without them.</summary>
+    ''' <summary>Mono drops the backslashes of an unquoted argument (and a space after one), so keys are
+    ''' compared without them.</summary>
     Private Function RegistryKey(text As String) As String
         Return Regex.Replace(text, "^HKEY_LOCAL_MACHINE", "HKLM", RegexOptions.IgnoreCase).Replace("\", "").ToUpperInvariant()
     End Function
