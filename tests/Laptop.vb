@@ -98,6 +98,15 @@ Friend Class Laptop
         Return New Machine().FindOne(header).GetValue(key)
     End Function
 
+    ''' <summary>Runs TrayExit, the tests' own program, as a process of its own; False if it had to be killed.</summary>
+    Public Function RunTrayExit(arguments As String) As Boolean
+        Using program As Process = Process.Start(Path.Combine(Folder, "LegionFanControl.Tests.exe"), arguments)
+            If program.WaitForExit(90000) Then Return True
+            program.Kill()
+            Return False
+        End Using
+    End Function
+
     ''' <summary>One second of the program's timer.</summary>
     Public Sub Tick()
         Invoke("Timer1_Tick", Form, EventArgs.Empty)

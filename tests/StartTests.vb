@@ -114,8 +114,7 @@ Public Class StartTests
     <Fact>
     Public Sub AnAutostartLaunchWaitsBeforeItStarts()
         Laptop.Run(Sub(pc)
-                       Dim program As Process = Process.Start(Path.Combine(Laptop.Folder, "LegionFanControl.Tests.exe"), "/a")
-                       Assert.True(program.WaitForExit(90000))
+                       Assert.True(pc.RunTrayExit("/a"))
                        Assert.Contains("Autostart Launch", pc.Log())
                        Assert.Contains("Initial WMI PowerMode: 2", pc.Log())
                    End Sub)

@@ -1,4 +1,3 @@
-Imports System.IO
 Imports LegionFanControl_v3
 
 ''' <summary>
@@ -57,8 +56,7 @@ Public Class TrayTests
     <Fact>
     Public Sub ExitInTheTrayMenuEndsTheProgram()
         Laptop.Run(Sub(pc)
-                       Dim program As Process = Process.Start(Path.Combine(Laptop.Folder, "LegionFanControl.Tests.exe"))
-                       Assert.True(program.WaitForExit(60000))
+                       Assert.True(pc.RunTrayExit(""))
                        Assert.Contains("Normal User Exit", pc.Log())
                        Assert.Equal("STOPPED", pc.Value("service LFCRW", "State"))
                    End Sub)
