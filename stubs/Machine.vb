@@ -111,8 +111,10 @@ Friend Class Machine
         For line = 0 To memory.Lines.Count - 1
             If memory.Lines(line).StartsWith(";") OrElse Not memory.Lines(line).Contains("=") Then Continue For
             Dim offset As Long = address - ParseAddress(MemoryStart(line))
-            index = CInt(Math.Max(-1, Math.Min(offset, Integer.MaxValue)))
-            If offset >= 0 AndAlso offset < MemoryBytes(line).Length Then Return True
+            If offset >= 0 AndAlso offset < MemoryBytes(line).Length Then
+                index = CInt(offset)
+                Return True
+            End If
         Next
         Return False
     End Function
