@@ -52,6 +52,7 @@ Module Program
         Select Case words(1).ToLowerInvariant()
             Case "query"
                 Console.WriteLine("SERVICE_NAME: " & words(2) & vbCrLf & "        STATE              : " & service.GetValue("State"))
+                Return 0
             Case "stop"
                 service.SetValue("State", "STOPPED")
             Case "delete"
