@@ -23,11 +23,17 @@ Friend Class MachineSection
 
     ''' <summary>The keys in file order, for a WMI instance's properties.</summary>
     Public Function Keys() As List(Of String)
-        Return Lines.Where(Function(l) l.Contains("=") AndAlso Not l.TrimStart().StartsWith(";")).Select(Function(l) l.Substring(0, l.IndexOf("="c)).Trim()).ToList()
+        Return Lines.Select(AddressOf KeyOf).Where(Function(k) k IsNot Nothing).ToList()
+    End Function
+
+    ''' <summary>The key of a Key=Value line; Nothing for a comment (";...") or a line without "=".</summary>
+    Public Shared Function KeyOf(line As String) As String
+        If line.StartsWith(";") OrElse Not line.Contains("=") Then Return Nothing
+        Return line.Substring(0, line.IndexOf("="c)).Trim()
     End Function
 
     Private Function IndexOf(key As String) As Integer
-        Return Lines.FindIndex(Function(l) l.Contains("=") AndAlso String.Equals(l.Substring(0, l.IndexOf("="c)).Trim(), key, StringComparison.OrdinalIgnoreCase))
+        Return Lines.FindIndex(Function(l) String.Equals(KeyOf(l), key, StringComparison.OrdinalIgnoreCase))
     End Function
 End Class
 
@@ -83,7 +89,7 @@ Friend Class Machine
     Public Function ReadByte(address As Long) As Integer
         Dim line As Integer, index As Integer
         If Not Locate(address, line, index) Then Return 0
-        Return Convert.ToInt32(MemoryBytes(line)(index), 16)
+        Return Convert.ToInt32(MemoryBytes(FindOne("memory").Lines(line))(index), 16)
     End Function
 
     Public Sub WriteByte(address As Long, value As Integer)
@@ -91,10 +97,10 @@ Friend Class Machine
         Dim text As String = (value And &HFF).ToString("x2")
         Dim line As Integer, index As Integer
         If Locate(address, line, index) Then
-            Dim bytes As String() = MemoryBytes(line)
+            Dim bytes As String() = MemoryBytes(memory.Lines(line))
             bytes(index) = text
-            memory.Lines(line) = MemoryStart(line) & "=" & String.Join(" ", bytes)
-        ElseIf Locate(address - 1, line, index) AndAlso index = MemoryBytes(line).Length - 1 Then
+            memory.Lines(line) = MachineSection.KeyOf(memory.Lines(line)) & "=" & String.Join(" ", bytes)
+        ElseIf Locate(address - 1, line, index) AndAlso index = MemoryBytes(memory.Lines(line)).Length - 1 Then
             memory.Lines(line) &= " " & text
         Else
             memory.Lines.Add("0x" & address.ToString("X8") & "=" & text)
@@ -109,9 +115,10 @@ Friend Class Machine
         Dim memory As MachineSection = FindOne("memory")
         If memory Is Nothing Then Return False
         For line = 0 To memory.Lines.Count - 1
-            If memory.Lines(line).StartsWith(";") OrElse Not memory.Lines(line).Contains("=") Then Continue For
-            Dim offset As Long = address - ParseAddress(MemoryStart(line))
-            If offset >= 0 AndAlso offset < MemoryBytes(line).Length Then
+            Dim start As String = MachineSection.KeyOf(memory.Lines(line))
+            If start Is Nothing Then Continue For
+            Dim offset As Long = address - ParseAddress(start)
+            If offset >= 0 AndAlso offset < MemoryBytes(memory.Lines(line)).Length Then
                 index = CInt(offset)
                 Return True
             End If
@@ -119,14 +126,8 @@ Friend Class Machine
         Return False
     End Function
 
-    Private Function MemoryStart(line As Integer) As String
-        Dim l As String = FindOne("memory").Lines(line)
-        Return l.Substring(0, l.IndexOf("="c)).Trim()
-    End Function
-
-    Private Function MemoryBytes(line As Integer) As String()
-        Dim l As String = FindOne("memory").Lines(line)
-        Return l.Substring(l.IndexOf("="c) + 1).Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
+    Private Shared Function MemoryBytes(line As String) As String()
+        Return line.Substring(line.IndexOf("="c) + 1).Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
     End Function
 
     Private Shared Function Normalise(header As String) As String
