@@ -36,8 +36,11 @@ Partial Public Class Form1
             tbCurveFan9.Text = "0"
         End If
         ' The string converts to an integer implicitly. TrackBar.Value throws
-        ' ArgumentOutOfRangeException outside Minimum..Maximum, so the text must stay within the
-        ' trackbar's range.
+        ' ArgumentOutOfRangeException outside Minimum..Maximum, so a larger entry is pulled down to
+        ' the trackbar's maximum first.
+        If Val(tbCurveFan9.Text) > trbCurveFan9.Maximum Then
+            tbCurveFan9.Text = trbCurveFan9.Maximum
+        End If
         trbCurveFan9.Value = tbCurveFan9.Text
 
         ' The value is stored only for the mode named in SelectedButton. Any other value stores
@@ -63,6 +66,9 @@ Partial Public Class Form1
         If tbCurveFan10.Text = "" Then
             tbCurveFan10.Text = "0"
         End If
+        If Val(tbCurveFan10.Text) > trbCurveFan10.Maximum Then
+            tbCurveFan10.Text = trbCurveFan10.Maximum
+        End If
         trbCurveFan10.Value = tbCurveFan10.Text
 
         If SelectedButton = "Quiet" Then
@@ -85,6 +91,9 @@ Partial Public Class Form1
         tbCurveFan11.Text = r.Replace(tbCurveFan11.Text, "")
         If tbCurveFan11.Text = "" Then
             tbCurveFan11.Text = "0"
+        End If
+        If Val(tbCurveFan11.Text) > trbCurveFan11.Maximum Then
+            tbCurveFan11.Text = trbCurveFan11.Maximum
         End If
         trbCurveFan11.Value = tbCurveFan11.Text
 
@@ -519,7 +528,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub tbHysteresis_KeyPress(sender As Object, e As KeyPressEventArgs) Handles tbCurveTemp5.KeyPress
+    Private Sub tbHysteresis_KeyPress(sender As Object, e As KeyPressEventArgs) Handles tbHysteresis.KeyPress
         If Not Char.IsNumber(e.KeyChar) AndAlso Not Char.IsControl(e.KeyChar) Then
             e.Handled = True
         End If
@@ -532,10 +541,11 @@ Partial Public Class Form1
 
 
     Private Sub tbHysteresis_Leave(sender As Object, e As EventArgs) Handles tbHysteresis.Leave
-        ' The hysteresis is capped at 9 before it becomes BruteCurveCountdown.
-        If tbHysteresis.Text > 9 Then
+        ' The hysteresis is capped at 9 before it becomes BruteCurveCountdown. An empty box
+        ' becomes 0.
+        If Val(tbHysteresis.Text) > 9 Then
             tbHysteresis.Text = "9"
-        ElseIf tbHysteresis.Text < 0 Then
+        ElseIf Val(tbHysteresis.Text) < 0 Or tbHysteresis.Text = "" Then
             tbHysteresis.Text = 0
         End If
 
@@ -567,10 +577,10 @@ Partial Public Class Form1
 
 
     Private Sub tbAcceleration_Leave(sender As Object, e As EventArgs) Handles tbAcceleration.Leave
-        ' Acceleration is kept between 1 and 7, so an entry of 0 becomes 1.
-        If tbAcceleration.Text > 7 Then
+        ' Acceleration is kept between 1 and 7, so an entry of 0, or an empty box, becomes 1.
+        If Val(tbAcceleration.Text) > 7 Then
             tbAcceleration.Text = "7"
-        ElseIf tbAcceleration.Text < 1 Then
+        ElseIf Val(tbAcceleration.Text) < 1 Then
             tbAcceleration.Text = 1
         End If
 

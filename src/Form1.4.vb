@@ -258,21 +258,26 @@ Partial Public Class Form1
         GetRawHexCurve.WaitForExit()
 
         Dim RawHexFanCurve() As String = GetRawHexCurve.StandardOutput.ReadToEnd.Trim.Split(" "c)
-        ' Each token is parsed as hex and must fit in a byte. Empty output, or a doubled space,
-        ' gives an empty token and Convert throws, which leaves the power mode at 3 and the brute
-        ' curve unchecked.
-        Dim RawHexFanCurveArray = RawHexFanCurve.Select(Function(n) Convert.ToByte(Convert.ToInt32(n, 16))).ToArray
-        ' The largest curve point is in hundreds of RPM, so "00" is appended as text. For example,
-        ' bytes 1E, 2C and 30 give a maximum of 48 and a limit of "4800".
-        WMI_MaxSupportedFanSpeed = RawHexFanCurveArray.Max & "00"
+        ' Each token is parsed as hex and must fit in a byte. Empty output, a doubled space or a
+        ' reply such as "Driver Not Loaded" makes Convert throw: the limit then stays as it was,
+        ' and the mode saved above is still restored below.
+        Try
+            Dim RawHexFanCurveArray = RawHexFanCurve.Select(Function(n) Convert.ToByte(Convert.ToInt32(n, 16))).ToArray
+            ' The largest curve point is in hundreds of RPM, so "00" is appended as text. For
+            ' example, bytes 1E, 2C and 30 give a maximum of 48 and a limit of "4800".
+            WMI_MaxSupportedFanSpeed = RawHexFanCurveArray.Max & "00"
 
-        FileLog = My.Computer.FileSystem.OpenTextFileWriter(LogPath, True)
-        FileLog.WriteLine("Fan Curve Limit: " & RawHexFanCurveArray.Max & "00 RPM")
-        FileLog.Close()
+            FileLog = My.Computer.FileSystem.OpenTextFileWriter(LogPath, True)
+            FileLog.WriteLine("Fan Curve Limit: " & RawHexFanCurveArray.Max & "00 RPM")
+            FileLog.Close()
+        Catch ex As Exception
+            FileLog = My.Computer.FileSystem.OpenTextFileWriter(LogPath, True)
+            FileLog.WriteLine("Fan Curve Limit not read: " & ex.Message)
+            FileLog.Close()
+        End Try
 
-        ' This is an implicit conversion, so non-numeric text in tbHysteresis throws here, after
-        ' the new limit has already been stored and logged.
-        BruteCurveCountdown = tbHysteresis.Text
+        ' An empty hysteresis box counts as 0.
+        BruteCurveCountdown = Val(tbHysteresis.Text)
         cbBruteCurve.Checked = True
 
         ' A saved mode other than 1, 2 or 3 reapplies no curve and leaves the machine in mode 3.

@@ -151,6 +151,7 @@ Partial Public Class Form1
         ProcessStartup.Start()
         ' This waits so that the next write to the controller cannot overlap this one.
         ProcessStartup.WaitForExit()
+        ProcessStartup.Dispose()
     End Sub
 
 End Class

@@ -51,6 +51,9 @@ Partial Public Class Form1
 
         DetectVulnerableDriverBlocklist()
 
+        ' Each of the three checks above closes the form when it refuses, and start-up stops there.
+        If Me.IsDisposed Then Exit Sub
+
         CheckWindowsPowerPlansExist()
 
         WMIGetInstance()
@@ -229,6 +232,7 @@ Partial Public Class Form1
                         formMemoryHuntMatch = "RWDrv Load Issue"
                         MsgBox("Could not load RwDrv.sys. Common causes for this are Anticheat, Antivirus, Read Write Everything, Windows Insider Dev Builds.", MsgBoxStyle.Critical, "Error")
                         Me.Close()
+                        Exit Sub
                     End If
 
 
@@ -239,6 +243,7 @@ Partial Public Class Form1
                     FileLog.Close()
                     MsgBox("Fan Curve Table not found. Incompatible laptop. Closing.", MsgBoxStyle.Critical, "Error")
                     Me.Close()
+                    Exit Sub
                 End If
             End If
         End If
@@ -575,12 +580,13 @@ Partial Public Class Form1
             FileLog.WriteLine("Could not read valid GetSmartFan WMI Method result")
             FileLog.Close()
             Me.Close()
+            Exit Sub
 
         End If
 
         DetectTask()
 
-        BruteCurveCountdown = tbHysteresis.Text
+        BruteCurveCountdown = Val(tbHysteresis.Text)
 
         lblBuildDate.Text = BuildDate
         lblVersion.Text = Version
@@ -616,6 +622,7 @@ Partial Public Class Form1
                 FileLog.Close()
                 MsgBox("Please disable Advanced Thermal Optimisation in BIOS settings.", MsgBoxStyle.Critical, "LegionFanControl - Advanced Thermal Optimisation Detected")
                 Me.Close()
+                Exit Sub
 
             End If
         End If
@@ -641,6 +648,7 @@ Partial Public Class Form1
                 FileLog.Close()
                 MsgBox("Please disable Advanced Thermal Optimisation in BIOS settings.", MsgBoxStyle.Critical, "LegionFanControl - Advanced Thermal Optimisation Detected")
                 Me.Close()
+                Exit Sub
 
             End If
         End If

@@ -122,7 +122,7 @@ Partial Public Class Form1
             WMIPowerModeTarget = 2
             WMISetPowerMode()
             WMIWindowsPowerPlanTarget = "85d583c5-cf2e-4197-80Fd-3789a227a72c"
-            WMISetPowerMode()
+            WMISetWindowsPowerPlan()
 
             Dim y As Integer
             ' Timer1 was disabled above, so the DoEvents calls in this wait cannot run a tick that
@@ -140,7 +140,7 @@ Partial Public Class Form1
             WMIPowerModeTarget = 1
             WMISetPowerMode()
             WMIWindowsPowerPlanTarget = "16edbccd-dee9-4ec4-ace5-2f0b5f2a8975"
-            WMISetPowerMode()
+            WMISetWindowsPowerPlan()
 
             Dim y As Integer
             For y = 1 To 30 'Create 3 second delay
@@ -156,7 +156,7 @@ Partial Public Class Form1
             WMIPowerModeTarget = 2
             WMISetPowerMode()
             WMIWindowsPowerPlanTarget = "85d583c5-cf2e-4197-80Fd-3789a227a72c"
-            WMISetPowerMode()
+            WMISetWindowsPowerPlan()
 
             Dim y As Integer
             For y = 1 To 30 'Create 3 second delay
@@ -258,8 +258,8 @@ Partial Public Class Form1
                     ApplyCurve()
                     ' The countdown makes ApplyCurve run once and then skip the next N ticks,
                     ' where N is the Hysteresis box. With Hysteresis 5 the curve is applied on
-                    ' every sixth tick. A non-numeric entry makes this conversion throw.
-                    BruteCurveCountdown = tbHysteresis.Text
+                    ' every sixth tick. An empty box counts as 0.
+                    BruteCurveCountdown = Val(tbHysteresis.Text)
                 Else
                     BruteCurveCountdown = BruteCurveCountdown - 1
                 End If
@@ -288,7 +288,7 @@ Partial Public Class Form1
             If cbBruteCurve.Checked = True Then
                 If BruteCurveCountdown = 0 Then
                     ApplyCurve()
-                    BruteCurveCountdown = tbHysteresis.Text
+                    BruteCurveCountdown = Val(tbHysteresis.Text)
                 Else
                     BruteCurveCountdown = BruteCurveCountdown - 1
                 End If
@@ -316,7 +316,7 @@ Partial Public Class Form1
             If cbBruteCurve.Checked = True Then
                 If BruteCurveCountdown = 0 Then
                     ApplyCurve()
-                    BruteCurveCountdown = tbHysteresis.Text
+                    BruteCurveCountdown = Val(tbHysteresis.Text)
                 Else
                     BruteCurveCountdown = BruteCurveCountdown - 1
                 End If
@@ -350,6 +350,7 @@ Partial Public Class Form1
         procGetTempSensor.WaitForExit()
         Dim strQueryTempOutput As String
         strQueryTempOutput = procGetTempSensor.StandardOutput.ReadToEnd()
+        procGetTempSensor.Dispose()
 
         'Print CPU Temp Value
         tbCPUTempSensor.Text = "Ignore for now"

@@ -30,6 +30,18 @@ Public Class CurveTests
                    End Sub)
     End Sub
 
+    <Fact>
+    Public Sub AFanSpeedTypedAboveItsSliderIsKeptAtTheSlidersMaximum()
+        Laptop.Run(Sub(pc)
+                       pc.Start()
+                       pc.Form.trbCurveFan9 = New TrackBar With {.Maximum = 49}
+                       pc.Form.tbCurveFan9 = New TextBox With {.Text = "75"}
+                       pc.Invoke("tbCurveFan9_TextChanged", pc.Form.tbCurveFan9, EventArgs.Empty)
+                       Assert.Equal(49, pc.Form.trbCurveFan9.Value)
+                       Assert.Equal("49", pc.Field("BalanceCurveFanSpeed9"))
+                   End Sub)
+    End Sub
+
     <Theory>
     <InlineData(4, "70", "54")>
     <InlineData(5, "40", "67")>

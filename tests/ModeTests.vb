@@ -57,4 +57,17 @@ Public Class ModeTests
                    End Sub)
     End Sub
 
+    <Fact>
+    Public Sub AnUnreadableCurveOrHysteresisStillReappliesTheMode()
+        Laptop.Run(Sub(pc)
+                       pc.Start()
+                       pc.Edit(Sub(m) m.FindOne("service LFCRW").SetValue("State", "STOPPED"))
+                       pc.Form.tbHysteresis.Text = ""
+                       pc.Form.Button2.PerformClick()
+                       Assert.Equal("4900", pc.Field("WMI_MaxSupportedFanSpeed"))
+                       Assert.Equal("2", pc.Value("wmi root\WMI LENOVO_GAMEZONE_DATA", "GetThermalMode.Data"))
+                       Assert.True(pc.Form.cbBruteCurve.Checked)
+                   End Sub)
+    End Sub
+
 End Class

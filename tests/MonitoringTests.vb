@@ -62,6 +62,12 @@ Public Class MonitoringTests
                        Next
                        pc.Tick()
                        Assert.Equal("16", pc.Bytes(&HFE00D543L, 1))
+                       ' A box cleared but not yet left counts as no hysteresis.
+                       pc.Form.tbHysteresis.Text = ""
+                       For tick = 1 To 3
+                           pc.Tick()
+                       Next
+                       Assert.Equal(0, pc.Field("BruteCurveCountdown"))
                    End Sub)
     End Sub
 

@@ -67,6 +67,8 @@ Public Class SettingsTests
     <InlineData("Hysteresis", "12", "9")>
     <InlineData("Acceleration", "9", "7")>
     <InlineData("Acceleration", "0", "1")>
+    <InlineData("Hysteresis", "", "0")>
+    <InlineData("Acceleration", "", "1")>
     Public Sub HysteresisAndAccelerationAreKeptInTheirBounds(setting As String, typed As String, kept As String)
         Laptop.Run(Sub(pc)
                        pc.Start()

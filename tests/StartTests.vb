@@ -58,9 +58,11 @@ Public Class StartTests
                        Finally
                            If File.Exists(driver & ".away") Then File.Move(driver & ".away", driver)
                        End Try
-                       Assert.StartsWith(message, pc.Messages.First())
+                       Assert.StartsWith(message, Assert.Single(pc.Messages))
                        Assert.Contains(logLine, pc.Log())
-                       Assert.Contains("Normal User Exit", pc.Log())
+                       ' Start-up stops at the refusal: nothing is logged after the exit, and nothing fails.
+                       Assert.EndsWith("Normal User Exit" & Environment.NewLine, pc.Log())
+                       Assert.Empty(pc.Errors)
                        Assert.True(pc.Form.IsDisposed)
                    End Sub)
     End Sub
