@@ -14,28 +14,28 @@ Partial Public Class Form1
     ''' </summary>
     Public Sub BruteCurve()
         If WMIGetPowerModeValue = "1" Then
-            CurveFanSpeed4 = Hex(QuietCurveFanSpeed4).ToString
-            CurveFanSpeed5 = Hex(QuietCurveFanSpeed5).ToString
-            CurveFanSpeed6 = Hex(QuietCurveFanSpeed6).ToString
-            CurveFanSpeed7 = Hex(QuietCurveFanSpeed7).ToString
-            CurveFanSpeed8 = Hex(QuietCurveFanSpeed8).ToString
-            CurveFanSpeed9 = Hex(QuietCurveFanSpeed9).ToString
+            CurveFanSpeed4 = Hex(QuietCurveFanSpeed4)
+            CurveFanSpeed5 = Hex(QuietCurveFanSpeed5)
+            CurveFanSpeed6 = Hex(QuietCurveFanSpeed6)
+            CurveFanSpeed7 = Hex(QuietCurveFanSpeed7)
+            CurveFanSpeed8 = Hex(QuietCurveFanSpeed8)
+            CurveFanSpeed9 = Hex(QuietCurveFanSpeed9)
 
         ElseIf WMIGetPowerModeValue = "2" Then
-            CurveFanSpeed4 = Hex(BalanceCurveFanSpeed4).ToString
-            CurveFanSpeed5 = Hex(BalanceCurveFanSpeed5).ToString
-            CurveFanSpeed6 = Hex(BalanceCurveFanSpeed6).ToString
-            CurveFanSpeed7 = Hex(BalanceCurveFanSpeed7).ToString
-            CurveFanSpeed8 = Hex(BalanceCurveFanSpeed8).ToString
-            CurveFanSpeed9 = Hex(BalanceCurveFanSpeed9).ToString
+            CurveFanSpeed4 = Hex(BalanceCurveFanSpeed4)
+            CurveFanSpeed5 = Hex(BalanceCurveFanSpeed5)
+            CurveFanSpeed6 = Hex(BalanceCurveFanSpeed6)
+            CurveFanSpeed7 = Hex(BalanceCurveFanSpeed7)
+            CurveFanSpeed8 = Hex(BalanceCurveFanSpeed8)
+            CurveFanSpeed9 = Hex(BalanceCurveFanSpeed9)
 
         ElseIf WMIGetPowerModeValue = "3" Then
-            CurveFanSpeed4 = Hex(PerformanceCurveFanSpeed4).ToString
-            CurveFanSpeed5 = Hex(PerformanceCurveFanSpeed5).ToString
-            CurveFanSpeed6 = Hex(PerformanceCurveFanSpeed6).ToString
-            CurveFanSpeed7 = Hex(PerformanceCurveFanSpeed7).ToString
-            CurveFanSpeed8 = Hex(PerformanceCurveFanSpeed8).ToString
-            CurveFanSpeed9 = Hex(PerformanceCurveFanSpeed9).ToString
+            CurveFanSpeed4 = Hex(PerformanceCurveFanSpeed4)
+            CurveFanSpeed5 = Hex(PerformanceCurveFanSpeed5)
+            CurveFanSpeed6 = Hex(PerformanceCurveFanSpeed6)
+            CurveFanSpeed7 = Hex(PerformanceCurveFanSpeed7)
+            CurveFanSpeed8 = Hex(PerformanceCurveFanSpeed8)
+            CurveFanSpeed9 = Hex(PerformanceCurveFanSpeed9)
         End If
 
         ' Example with thresholds "32", "3C", "46", "50" (50, 60, 70, 80). A temperature of 65

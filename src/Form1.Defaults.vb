@@ -512,10 +512,9 @@ Partial Public Class Form1
     Dim FanlessProtection7_FF_D5 As String = "0xFF00D5D2"
     Dim FanlessProtection8_FF_D5 As String = "0xFF00D5D3"
     ''' <summary>
-    ''' Both files are expected next to the executable; the trailing empty string adds nothing to
-    ''' the path.
+    ''' Both files are expected next to the executable.
     ''' </summary>
-    Dim MemPath As String = AppDomain.CurrentDomain.BaseDirectory & "PoC.exe" & ""
-    Dim RwDrv As String = AppDomain.CurrentDomain.BaseDirectory & "RwDrv.sys" & ""
+    Dim MemPath As String = AppDomain.CurrentDomain.BaseDirectory & "PoC.exe"
+    Dim RwDrv As String = AppDomain.CurrentDomain.BaseDirectory & "RwDrv.sys"
 
 End Class

@@ -30,7 +30,6 @@ Partial Public Class Form1
         Try
             If WMI_MaxSupportedFanSpeedOK = False Then
                 Dim WMISearcher As Management.ManagementObject = New System.Management.ManagementObject("root\WMI", "LENOVO_GAMEZONE_DATA.InstanceName='" & WMI_Instance & "'", Nothing)
-                Dim InParams As Management.ManagementBaseObject = Nothing
                 Dim WMIOutput As Management.ManagementBaseObject = WMISearcher.InvokeMethod("GetFanMaxSpeed", Nothing, Nothing)
                 WMI_MaxSupportedFanSpeed = WMIOutput("Data").ToString.Trim
                 WMI_MaxSupportedFanSpeedOK = True
@@ -101,7 +100,6 @@ Partial Public Class Form1
     Public Sub WMIGetPowerMode()
 
         Dim WMISearcher As Management.ManagementObject = New System.Management.ManagementObject("root\WMI", "LENOVO_GAMEZONE_DATA.InstanceName='" & WMI_Instance & "'", Nothing)
-        Dim InParams As Management.ManagementBaseObject = Nothing
         Dim WMIOutput As Management.ManagementBaseObject = WMISearcher.InvokeMethod("GetThermalMode", Nothing, Nothing)
         WMIGetPowerModeValue = WMIOutput("Data")
 
@@ -132,7 +130,6 @@ Partial Public Class Form1
         ' A fixed instance name is used rather than WMI_Instance, so this does not depend on
         ' WMIGetInstance having run.
         Dim WMISearcher As Management.ManagementObject = New System.Management.ManagementObject("root\WMI", "LENOVO_GAMEZONE_DATA.InstanceName='ACPI\PNP0C14\GMZN_0'", Nothing)
-        Dim InParams As Management.ManagementBaseObject = Nothing
         Dim WMIOutput As Management.ManagementBaseObject = WMISearcher.InvokeMethod("GetGSyncStatus", Nothing, Nothing)
 
         ' Only "1" clears HybridMode; "0" and any other value set it.
@@ -416,7 +413,6 @@ Partial Public Class Form1
         ElseIf WMIGetRealFanSpeedMethod = 1 Then
             Try
                 Dim WMISearcher As Management.ManagementObject = New System.Management.ManagementObject("root\WMI", "LENOVO_GAMEZONE_DATA.InstanceName='" & WMI_Instance & "'", Nothing)
-                Dim InParams As Management.ManagementBaseObject = Nothing
                 Dim WMIOutput As Management.ManagementBaseObject = WMISearcher.InvokeMethod("GetFan1Speed", Nothing, Nothing)
                 WMIRealFanSpeed = WMIOutput("Data").ToString.Trim
             Catch err As Management.ManagementException

@@ -342,7 +342,7 @@ Partial Public Class Form1
         ' On .NET 5 UseShellExecute defaults to False, and a URL can only be handed to the default
         ' browser through the shell.
         sInfo.UseShellExecute = True
-        Dim Browser As Process = Process.Start(sInfo)
+        Process.Start(sInfo)
     End Sub
 
     Private Sub btnSaveLoad_Click(sender As Object, e As EventArgs) Handles btnSaveLoad.Click
@@ -393,21 +393,21 @@ Partial Public Class Form1
         Dim myURL As String = "https://www.paypal.com/donate/?hosted_button_id=DONATE_BUTTON_ID"
         Dim sInfo As New ProcessStartInfo(myURL)
         sInfo.UseShellExecute = True
-        Dim Browser As Process = Process.Start(sInfo)
+        Process.Start(sInfo)
     End Sub
 
     Private Sub btnUpdate_Click(sender As Object, e As EventArgs) Handles btnUpdate.Click
         Dim myURL As String = "https://updates.example"
         Dim sInfo As New ProcessStartInfo(myURL)
         sInfo.UseShellExecute = True
-        Dim Browser As Process = Process.Start(sInfo)
+        Process.Start(sInfo)
     End Sub
 
     Private Sub btnUpdate2_Click(sender As Object, e As EventArgs) Handles btnUpdate2.Click
         Dim myURL As String = "https://updates.example"
         Dim sInfo As New ProcessStartInfo(myURL)
         sInfo.UseShellExecute = True
-        Dim Browser As Process = Process.Start(sInfo)
+        Process.Start(sInfo)
     End Sub
 
     Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbLaunchBoot.CheckedChanged

@@ -1,7 +1,6 @@
 Imports Microsoft.Win32
 Imports System.IO
 Imports System.Net
-Imports LegionFanControl_v3.StressTests
 Imports System.Management
 Imports System.Web
 
@@ -24,8 +23,8 @@ Partial Public Class Form1
 
         'Write to the log
         FileLog.WriteLine("Date: " & DateTime.Now)
-        ' Version and BuildDate are declared without a type, so they are Object and WriteLine
-        ' writes their string form.
+        ' Version is declared without a type, so it is an Object and WriteLine writes its string
+        ' form.
         FileLog.WriteLine(Version)
         FileLog.WriteLine(BuildDate)
         FileLog.WriteLine("Working Directory: " & AppDomain.CurrentDomain.BaseDirectory)

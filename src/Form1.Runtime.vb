@@ -51,7 +51,7 @@ Partial Public Class Form1
             FileLog = My.Computer.FileSystem.OpenTextFileWriter(LogPath, True)
             FileLog.WriteLine("Task detected: False")
             FileLog.Close()
-        ElseIf TaskQueryContents.ToString.Contains("LegionFanControlV2") Then
+        ElseIf TaskQueryContents.Contains("LegionFanControlV2") Then
             TaskInitial = True
             cbLaunchBoot.Checked = True
             FileLog = My.Computer.FileSystem.OpenTextFileWriter(LogPath, True)
@@ -414,7 +414,7 @@ Partial Public Class Form1
         ' CheckState is written as a number, 0 for unchecked and 1 for checked.
         Settings.WriteLine("EnforcePowerPlans=" & cbPowerPlan.CheckState)
         Settings.WriteLine("StartMinimised=" & cbStartMinimised.CheckState)
-        Settings.WriteLine("Hysteresis=" & tbHysteresis.Text.ToString)
+        Settings.WriteLine("Hysteresis=" & tbHysteresis.Text)
         Settings.WriteLine("Acceleration=" & tbAcceleration.Text)
 
         'Save Fanlimit
