@@ -29,8 +29,8 @@ Partial Public Class Form1
         ' This source sets the value without logging it.
         Try
             If WMI_MaxSupportedFanSpeedOK = False Then
-                Dim WMISearcher As Management.ManagementObject = New System.Management.ManagementObject("root\WMI", "LENOVO_GAMEZONE_DATA.InstanceName='" & WMI_Instance & "'", Nothing)
-                Dim WMIOutput As Management.ManagementBaseObject = WMISearcher.InvokeMethod("GetFanMaxSpeed", Nothing, Nothing)
+                Dim WMIObject As Management.ManagementObject = New System.Management.ManagementObject("root\WMI", "LENOVO_GAMEZONE_DATA.InstanceName='" & WMI_Instance & "'", Nothing)
+                Dim WMIOutput As Management.ManagementBaseObject = WMIObject.InvokeMethod("GetFanMaxSpeed", Nothing, Nothing)
                 WMI_MaxSupportedFanSpeed = WMIOutput("Data").ToString.Trim
                 WMI_MaxSupportedFanSpeedOK = True
             End If
@@ -99,8 +99,8 @@ Partial Public Class Form1
 
     Public Sub WMIGetPowerMode()
 
-        Dim WMISearcher As Management.ManagementObject = New System.Management.ManagementObject("root\WMI", "LENOVO_GAMEZONE_DATA.InstanceName='" & WMI_Instance & "'", Nothing)
-        Dim WMIOutput As Management.ManagementBaseObject = WMISearcher.InvokeMethod("GetThermalMode", Nothing, Nothing)
+        Dim WMIObject As Management.ManagementObject = New System.Management.ManagementObject("root\WMI", "LENOVO_GAMEZONE_DATA.InstanceName='" & WMI_Instance & "'", Nothing)
+        Dim WMIOutput As Management.ManagementBaseObject = WMIObject.InvokeMethod("GetThermalMode", Nothing, Nothing)
         WMIGetPowerModeValue = WMIOutput("Data")
 
     End Sub
@@ -129,8 +129,8 @@ Partial Public Class Form1
 
         ' A fixed instance name is used rather than WMI_Instance, so this does not depend on
         ' WMIGetInstance having run.
-        Dim WMISearcher As Management.ManagementObject = New System.Management.ManagementObject("root\WMI", "LENOVO_GAMEZONE_DATA.InstanceName='ACPI\PNP0C14\GMZN_0'", Nothing)
-        Dim WMIOutput As Management.ManagementBaseObject = WMISearcher.InvokeMethod("GetGSyncStatus", Nothing, Nothing)
+        Dim WMIObject As Management.ManagementObject = New System.Management.ManagementObject("root\WMI", "LENOVO_GAMEZONE_DATA.InstanceName='ACPI\PNP0C14\GMZN_0'", Nothing)
+        Dim WMIOutput As Management.ManagementBaseObject = WMIObject.InvokeMethod("GetGSyncStatus", Nothing, Nothing)
 
         ' Only "1" clears HybridMode; "0" and any other value set it.
         If WMIOutput("Data") = "0" Then
@@ -401,19 +401,19 @@ Partial Public Class Form1
         ' the box shows the last reading again.
         If WMIGetRealFanSpeedMethod = 2 Then
             Try
-                Dim WMISearcher As Management.ManagementObject = New System.Management.ManagementObject("root\WMI", "LENOVO_FAN_METHOD.InstanceName='" & WMI_Instance & "'", Nothing)
-                Dim InParams As Management.ManagementBaseObject = WMISearcher.GetMethodParameters("Fan_GetCurrentFanSpeed")
+                Dim WMIObject As Management.ManagementObject = New System.Management.ManagementObject("root\WMI", "LENOVO_FAN_METHOD.InstanceName='" & WMI_Instance & "'", Nothing)
+                Dim InParams As Management.ManagementBaseObject = WMIObject.GetMethodParameters("Fan_GetCurrentFanSpeed")
                 Dim OutParams As Management.ManagementBaseObject
                 InParams("FanID") = 0
-                OutParams = WMISearcher.InvokeMethod("Fan_GetCurrentFanSpeed", InParams, Nothing)
+                OutParams = WMIObject.InvokeMethod("Fan_GetCurrentFanSpeed", InParams, Nothing)
                 WMIRealFanSpeed = OutParams("CurrentFanSpeed").ToString.Trim
             Catch err As Management.ManagementException
                 WMIGetRealFanSpeedMethod = 1
             End Try
         ElseIf WMIGetRealFanSpeedMethod = 1 Then
             Try
-                Dim WMISearcher As Management.ManagementObject = New System.Management.ManagementObject("root\WMI", "LENOVO_GAMEZONE_DATA.InstanceName='" & WMI_Instance & "'", Nothing)
-                Dim WMIOutput As Management.ManagementBaseObject = WMISearcher.InvokeMethod("GetFan1Speed", Nothing, Nothing)
+                Dim WMIObject As Management.ManagementObject = New System.Management.ManagementObject("root\WMI", "LENOVO_GAMEZONE_DATA.InstanceName='" & WMI_Instance & "'", Nothing)
+                Dim WMIOutput As Management.ManagementBaseObject = WMIObject.InvokeMethod("GetFan1Speed", Nothing, Nothing)
                 WMIRealFanSpeed = WMIOutput("Data").ToString.Trim
             Catch err As Management.ManagementException
                 WMIGetRealFanSpeedMethod = 2

@@ -410,7 +410,7 @@ Partial Public Class Form1
         Process.Start(sInfo)
     End Sub
 
-    Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbLaunchBoot.CheckedChanged
+    Private Sub cbLaunchBoot_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbLaunchBoot.CheckedChanged
         ' While TaskInitial is True, a change runs no script and only clears the flag. Exactly one
         ' change is passed over before later toggles register or unregister the task.
         If TaskInitial = False And cbLaunchBoot.Checked = True Then

@@ -44,22 +44,22 @@ Partial Public Class Form1
 
             ' Each key names the form field that receives the value beside it, so changing a key
             ' moves that value to another field.
-            Dim OEC As New Specialized.NameValueCollection
-            OEC.Add("entry.1000071334", formVersion)
-            OEC.Add("entry.1786688965", formModelName)
-            OEC.Add("entry.1742795697", formBiosVersion)
+            Dim FormFields As New Specialized.NameValueCollection
+            FormFields.Add("entry.1000071334", formVersion)
+            FormFields.Add("entry.1786688965", formModelName)
+            FormFields.Add("entry.1742795697", formBiosVersion)
 
-            OEC.Add("entry.672277243", formCPU)
-            OEC.Add("entry.1213847359", formGPU)
-            OEC.Add("entry.1221814804", formMemoryHuntResult)
-            OEC.Add("entry.1935456405", formMemoryHuntMatch)
-            OEC.Add("entry.1319565623", formUUID)
+            FormFields.Add("entry.672277243", formCPU)
+            FormFields.Add("entry.1213847359", formGPU)
+            FormFields.Add("entry.1221814804", formMemoryHuntResult)
+            FormFields.Add("entry.1935456405", formMemoryHuntMatch)
+            FormFields.Add("entry.1319565623", formUUID)
 
             Dim Uploader As New WebClient()
 
             ' UploadValues is synchronous and blocks the calling thread until the server answers
             ' or the request fails.
-            Uploader.UploadValues("https://docs.google.com/forms/d/e/YOUR_FORM_ID/formResponse", OEC)
+            Uploader.UploadValues("https://docs.google.com/forms/d/e/YOUR_FORM_ID/formResponse", FormFields)
 
         Catch
         End Try

@@ -76,11 +76,11 @@ Partial Public Class Form1
                 }
         procCheckCoreIsolation.Start()
         procCheckCoreIsolation.WaitForExit()
-        Dim output1 As String
-        output1 = procCheckCoreIsolation.StandardOutput.ReadToEnd
+        Dim output As String
+        output = procCheckCoreIsolation.StandardOutput.ReadToEnd
         ' reg query prints DWORD data in hex, so an enabled flag shows as 0x1. If the value is
         ' absent, standard output holds no 0x1 and startup continues.
-        If output1.Contains("0x1") Then
+        If output.Contains("0x1") Then
             FileLog = My.Computer.FileSystem.OpenTextFileWriter(LogPath, True)
             FileLog.WriteLine("Core Isolation Memory Integrity detected. Closing...")
             FileLog.Close()
@@ -100,9 +100,9 @@ Partial Public Class Form1
                 }
         procCheckVulnerableDriverBlocklist.Start()
         procCheckVulnerableDriverBlocklist.WaitForExit()
-        Dim output2 As String
-        output2 = procCheckVulnerableDriverBlocklist.StandardOutput.ReadToEnd
-        If output2.Contains("0x1") Then
+        Dim output As String
+        output = procCheckVulnerableDriverBlocklist.StandardOutput.ReadToEnd
+        If output.Contains("0x1") Then
             FileLog = My.Computer.FileSystem.OpenTextFileWriter(LogPath, True)
             FileLog.WriteLine("VulnerableDriverBlocklist Detected. Closing...")
             FileLog.Close()
@@ -384,7 +384,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub frmMain_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+    Private Sub Form1_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         ' The form is hidden rather than left on the taskbar, so the tray icon becomes the way
         ' back to it.
         If Me.WindowState = Windows.Forms.FormWindowState.Minimized Then

@@ -65,7 +65,7 @@ Partial Public Class Form1
     Friend WithEvents btnAddStartup As Button
 
 
-    '2. General Variables
+    'General Variables
     'Stores file version numbers
 
     Dim formModelName As String     'Stores Model Name of Laptop
